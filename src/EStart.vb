@@ -14,11 +14,14 @@ Public Class EStart
     Public Shared Function GetOsFriendlyName() As String
         Dim result As String
         Dim rk As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion", False)
+        ' Before Windows 10 the version is only in CurrentVersion ("6.1"), and UBR may be missing.
+        Dim cv() As String = (rk.GetValue("CurrentVersion", "") & ".").Split("."c)
 
-        Dim mv As String = rk.GetValue("CurrentMajorVersionNumber").ToString()
-        Dim iv As String = rk.GetValue("CurrentMinorVersionNumber").ToString()
-        Dim nm As String = rk.GetValue("CurrentBuild").ToString()
-        Dim ur As String = rk.GetValue("UBR").ToString()
+        Dim mv As String = rk.GetValue("CurrentMajorVersionNumber", cv(0)).ToString()
+        Dim iv As String = rk.GetValue("CurrentMinorVersionNumber", cv(1)).ToString()
+        Dim nm As String = rk.GetValue("CurrentBuild", "").ToString()
+        Dim ur As String = rk.GetValue("UBR", "").ToString()
+        rk.Close()
 
         Select Case Long.Parse(mv)
             Case 5

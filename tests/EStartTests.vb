@@ -19,12 +19,19 @@ Public Class EStartTests
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE", False)
     End Sub
 
+    ' As Windows keeps it: before Windows 10 only CurrentVersion ("6.1") holds the version.
     Private Shared Sub SetWindows(major As Integer, minor As Integer, build As Integer)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE", False)
         Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(Version)
-            key.SetValue("CurrentMajorVersionNumber", major, RegistryValueKind.DWord)
-            key.SetValue("CurrentMinorVersionNumber", minor, RegistryValueKind.DWord)
             key.SetValue("CurrentBuild", build.ToString())
-            key.SetValue("UBR", 1, RegistryValueKind.DWord)
+            If major < 10 Then
+                key.SetValue("CurrentVersion", major & "." & minor)
+            Else
+                key.SetValue("CurrentVersion", "6.3")
+                key.SetValue("CurrentMajorVersionNumber", major, RegistryValueKind.DWord)
+                key.SetValue("CurrentMinorVersionNumber", minor, RegistryValueKind.DWord)
+                key.SetValue("UBR", 1, RegistryValueKind.DWord)
+            End If
         End Using
     End Sub
 
