@@ -102,12 +102,12 @@ EndA:
                 test = 0
             End If
         Else
-            test = 1
+            test = 0
             Exit Sub
         End If
         Exit Sub
 ERorX:
-        test = 1
+        test = 0
 
 
     End Sub

@@ -120,6 +120,17 @@ Public Class Form1Tests
         Assert.Equal("", Find("Label4").Text)
         Assert.Equal("Auto", Find("Button2").Text)
         Assert.Equal("ここをクリックでスタート！", Find("Button1").Text)
+
+        ' After a refusal, or a count of 0, one press of Auto starts it.
+        Find("TextBox2").Text = Ahead(10)
+        Click("Button2")
+        Assert.Equal("Stop!", Find("Button2").Text)
+        Click("Button2")
+        Find("TextBox1").Text = "0"
+        Click("Button2")
+        Find("TextBox1").Text = "50"
+        Click("Button2")
+        Assert.Equal("Stop!", Find("Button2").Text)
     End Sub
 
     <Fact>
