@@ -3,23 +3,23 @@ Public Class Form1
         Alias "PlaySoundA" (ByVal lpszName As String, _
         ByVal hModule As Int32, ByVal dwFlags As Int32) As Int32
     Private Const SND_ASYNC = &H1
-    Dim lngA As Long = 0
-    Dim test As Integer = 0
+    Dim lngRemaining As Long = 0
+    Dim autoOn As Integer = 0
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Button1.Text = "あと " & lngA - 1
+        Button1.Text = "あと " & lngRemaining - 1
         ' With 108 set, the first press shows あと 107 and 現在 1.
-        Label2.Text = "現在　" & Val(TextBox1.Text) - lngA + 1
-        lngA -= 1
-        If lngA <= 0 Then
+        Label2.Text = "現在　" & Val(TextBox1.Text) - lngRemaining + 1
+        lngRemaining -= 1
+        If lngRemaining <= 0 Then
             Timer1.Enabled = False
             Label4.Text = ""
             Button2.Text = "Auto"
-            test = 0
+            autoOn = 0
 
             MsgBox("終わりました。")
-            lngA = Val(TextBox1.Text)
+            lngRemaining = Val(TextBox1.Text)
             Button1.Text = "ここをクリックでスタート！"
             Label2.Text = ""
 
@@ -39,24 +39,24 @@ EndX:
     End Sub
 
     Private Sub TextBox1_TextChanged(sender As Object, e As EventArgs) Handles TextBox1.TextChanged
-        lngA = Val(TextBox1.Text)
+        lngRemaining = Val(TextBox1.Text)
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
 
         Dim FileNum As Integer = FreeFile()
-        Dim Toki As Integer = 0
+        Dim WavPlayed As Integer = 0
         On Error GoTo EndA
-        ' Opening for input only checks that a.wav exists; if it fails, Toki stays 0 and the tick
+        ' Opening for input only checks that a.wav exists; if it fails, WavPlayed stays 0 and the tick
         ' beeps instead.
         FileOpen(FileNum, "a.wav", OpenMode.Input)
         FileClose(FileNum)
         PlaySound("a.wav", 0, SND_ASYNC)
-        Toki = 2
+        WavPlayed = 2
 
 EndA:
         FileClose(FileNum)
-        If Toki = 0 Then Console.Beep()
+        If WavPlayed = 0 Then Console.Beep()
 
         ' Each tick reuses the click path, so timed and manual counts share one countdown and one
         ' finish.
@@ -73,15 +73,15 @@ EndA:
         On Error GoTo ERorX
 
 
-        If test > 0 Then
+        If autoOn > 0 Then
             Timer1.Enabled = False
             Label4.Text = ""
             Button2.Text = "Auto"
-            test = 0
+            autoOn = 0
             Exit Sub
         End If
 
-        If lngA > 0 Then
+        If lngRemaining > 0 Then
             ' The end time is a time of day, so one earlier than now counts as already passed.
             Subject = TimeSpan.Parse(TextBox2.Text) - Tmp.TimeOfDay
             Tmp2 = Subject.TotalSeconds
@@ -89,25 +89,25 @@ EndA:
             If Tmp2 > 0 Then
                 ' Interval spreads the remaining count evenly up to the end time; for example, 600
                 ' s left with 108 to go gives 5555 ms, shown as 5.556秒毎.
-                Tmp3 = 1000 * (Tmp2 / lngA)
+                Tmp3 = 1000 * (Tmp2 / lngRemaining)
                 Timer1.Interval = Tmp3
                 Timer1.Enabled = True
                 Label4.Text = Format(Tmp3 / 1000, "##0.000秒毎")
                 Button2.Text = "Stop!"
-                test = 1
+                autoOn = 1
             Else
                 Label4.Text = "現在時間がEND TIMEを超えてます"
                 Timer1.Enabled = False
                 Button2.Text = "Auto"
-                test = 0
+                autoOn = 0
             End If
         Else
-            test = 0
+            autoOn = 0
             Exit Sub
         End If
         Exit Sub
 ERorX:
-        test = 0
+        autoOn = 0
 
 
     End Sub
@@ -139,7 +139,7 @@ endX:
 
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
         ESTARTF()
-        lngA = Val(TextBox1.Text)
+        lngRemaining = Val(TextBox1.Text)
         Button1.Text = "ここをクリックでスタート！"
 
     End Sub
