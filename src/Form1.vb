@@ -65,11 +65,9 @@ EndA:
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim Tmp As Date
-        Dim Subject As TimeSpan
-        Dim Tmp2 As Double
-        Dim Tmp3 As Integer
-        Tmp = Date.Now
+        Dim TimeLeft As TimeSpan
+        Dim SecondsLeft As Double
+        Dim IntervalMs As Integer
         On Error GoTo ERorX
 
 
@@ -83,16 +81,16 @@ EndA:
 
         If lngRemaining > 0 Then
             ' The end time is a time of day, so one earlier than now counts as already passed.
-            Subject = TimeSpan.Parse(TextBox2.Text) - Tmp.TimeOfDay
-            Tmp2 = Subject.TotalSeconds
+            TimeLeft = TimeSpan.Parse(TextBox2.Text) - Date.Now.TimeOfDay
+            SecondsLeft = TimeLeft.TotalSeconds
 
-            If Tmp2 > 0 Then
+            If SecondsLeft > 0 Then
                 ' Interval spreads the remaining count evenly up to the end time; for example, 600
                 ' s left with 108 to go gives 5555 ms, shown as 5.556秒毎.
-                Tmp3 = 1000 * (Tmp2 / lngRemaining)
-                Timer1.Interval = Tmp3
+                IntervalMs = 1000 * (SecondsLeft / lngRemaining)
+                Timer1.Interval = IntervalMs
                 Timer1.Enabled = True
-                Label4.Text = Format(Tmp3 / 1000, "##0.000秒毎")
+                Label4.Text = Format(IntervalMs / 1000, "##0.000秒毎")
                 Button2.Text = "Stop!"
                 autoOn = 1
             Else
