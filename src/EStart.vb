@@ -1,15 +1,15 @@
 Imports Microsoft.Win32
 Public Class EStart
     'カウントダウン
-    Dim AAA As String = ""
+    Dim osName As String = ""
     ''' <summary>
     ''' Each flag is 0 until the error handler sets it to 9999. Flags are never reset, so values set
     ''' during Load carry into a later click.
     ''' </summary>
-    Dim bbb As Long = 0
-    Dim ccc As Long = 0
-    Dim ddd As Long = 0
-    Dim eee As Long = 0
+    Dim wmpMissing As Long = 0
+    Dim noPartnerCode As Long = 0
+    Dim lastError As Long = 0
+    Dim gcMissing As Long = 0
 
     Public Shared Function GetOsFriendlyName() As String
         Dim result As String
@@ -62,29 +62,29 @@ Public Class EStart
         'カウントダウン
         On Error GoTo errPosition
 
-        AAA = GetOsFriendlyName()
+        osName = GetOsFriendlyName()
 
-        If AAA.IndexOf("Windows 10") >= 0 Or AAA.IndexOf("Windows 11") >= 0 Then
+        If osName.IndexOf("Windows 10") >= 0 Or osName.IndexOf("Windows 11") >= 0 Then
             'Windows 10/11
             Dim AxWMP As Object = Nothing
             Dim t As Type
             t = Type.GetTypeFromCLSID(New Guid("B83FC273-3522-4CC6-92EC-75CC86678DA4"), True)
             AxWMP = Activator.CreateInstance(t)
 
-            If bbb = 9999 Then
+            If wmpMissing = 9999 Then
                 Dim AxGc As Object = Nothing
                 Dim ct As Type
                 ct = Type.GetTypeFromCLSID(New Guid("2ACECADE-0BC7-4c6f-95CF-A221CC161B52"), True)
                 AxGc = Activator.CreateInstance(ct)
 
-                If eee = 9999 Then
-                    Dim AxData As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\GMO INSIGHT\E START App", "PartnerCode", Nothing)
+                If gcMissing = 9999 Then
+                    Dim PartnerCode As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\GMO INSIGHT\E START App", "PartnerCode", Nothing)
                     ' A missing value comes back as Nothing, which equals "" in this comparison,
-                    ' so an absent or an empty partner code both set ccc.
-                    If AxData = "" Then
-                        ccc = 9999
+                    ' so an absent or an empty partner code both set noPartnerCode.
+                    If PartnerCode = "" Then
+                        noPartnerCode = 9999
                     End If
-                    If ccc = 9999 Then
+                    If noPartnerCode = 9999 Then
                         'データが全くない場合だけインストール
                         Dim FilNam As String = "ESTARTsetup.exe"
                         Dim ArgStr As String = "/VERYSILENT    /pc=PARTNER_CODE    /tag=PARTNER_CODE__soft"
@@ -98,24 +98,24 @@ Public Class EStart
         End If
 
         'ファイル書き込み
-        Call FileCloseE()
+        Call WriteIni()
 Errline:
         '閉じる
         Me.Close()
         Exit Sub
 
 errPosition:
-        ddd = Err.Number
+        lastError = Err.Number
 
-        ' The first error 429 sets bbb and a later one sets eee. Since flags persist from Load, a
-        ' 429 in a click may go straight to eee. Error 20 sets ccc; any other error changes no
-        ' flag.
-        If ddd = 429 And bbb <> 9999 Then
-            bbb = 9999
-        ElseIf ddd = 429 And eee <> 9999 Then
-            eee = 9999
-        ElseIf ddd = 20 And ccc <> 9999 Then
-            ccc = 9999
+        ' The first error 429 sets wmpMissing and a later one sets gcMissing. Since flags persist
+        ' from Load, a 429 in a click may go straight to gcMissing. Error 20 sets noPartnerCode; any
+        ' other error changes no flag.
+        If lastError = 429 And wmpMissing <> 9999 Then
+            wmpMissing = 9999
+        ElseIf lastError = 429 And gcMissing <> 9999 Then
+            gcMissing = 9999
+        ElseIf lastError = 20 And noPartnerCode <> 9999 Then
+            noPartnerCode = 9999
         End If
 
         ' Execution continues after the failing statement, so the following If tests the flag just
@@ -127,12 +127,12 @@ errPosition:
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         On Error Resume Next
         'ファイル書き込み
-        Call FileCloseE()
+        Call WriteIni()
         '閉じる
         Me.Close()
     End Sub
 
-    Private Sub FileCloseE()
+    Private Sub WriteIni()
 
         Dim intNum As Integer
         intNum = FreeFile()
@@ -142,12 +142,12 @@ errPosition:
         FileOpen(intNum, "ESTART.ini", OpenMode.Output)
 
         WriteLine(intNum, "E START アプリ")
-        WriteLine(intNum, AAA)
+        WriteLine(intNum, osName)
 
-        WriteLine(intNum, bbb)
-        WriteLine(intNum, eee)
-        WriteLine(intNum, ccc)
-        WriteLine(intNum, ddd)
+        WriteLine(intNum, wmpMissing)
+        WriteLine(intNum, gcMissing)
+        WriteLine(intNum, noPartnerCode)
+        WriteLine(intNum, lastError)
 
         FileClose(intNum)
 
@@ -156,36 +156,36 @@ errPosition:
     Private Sub EStart_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         On Error Resume Next
         'ファイル書き込み
-        Call FileCloseE()
+        Call WriteIni()
     End Sub
 
     Private Sub EStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'カウントダウン
         On Error GoTo errPosition
 
-        AAA = GetOsFriendlyName()
+        osName = GetOsFriendlyName()
 
-        If AAA.IndexOf("Windows 10") >= 0 Or AAA.IndexOf("Windows 11") >= 0 Then
+        If osName.IndexOf("Windows 10") >= 0 Or osName.IndexOf("Windows 11") >= 0 Then
             'Windows 10/11
             Dim AxWMP As Object = Nothing
             Dim t As Type
             t = Type.GetTypeFromCLSID(New Guid("B83FC273-3522-4CC6-92EC-75CC86678DA4"), True)
             AxWMP = Activator.CreateInstance(t)
 
-            If bbb = 9999 Then
+            If wmpMissing = 9999 Then
                 Dim AxGc As Object = Nothing
                 Dim ct As Type
                 ct = Type.GetTypeFromCLSID(New Guid("2ACECADE-0BC7-4c6f-95CF-A221CC161B52"), True)
                 AxGc = Activator.CreateInstance(ct)
 
-                If eee = 9999 Then
-                    Dim AxData As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\GMO INSIGHT\E START App", "PartnerCode", Nothing)
-                    If AxData = "" Then
-                        ccc = 9999
+                If gcMissing = 9999 Then
+                    Dim PartnerCode As Object = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\GMO INSIGHT\E START App", "PartnerCode", Nothing)
+                    If PartnerCode = "" Then
+                        noPartnerCode = 9999
                     End If
                     ' The form stays open for the user's choice only when every check fails;
                     ' otherwise Load records the results and closes it.
-                    If ccc = 9999 Then
+                    If noPartnerCode = 9999 Then
                         'データが全くない場合だけやめる
                         Exit Sub
                     End If
@@ -195,21 +195,21 @@ errPosition:
         End If
 
         'ファイル書き込み
-        Call FileCloseE()
+        Call WriteIni()
 Errline:
         '閉じる
         Me.Close()
         Exit Sub
 
 errPosition:
-        ddd = Err.Number
+        lastError = Err.Number
 
-        If ddd = 429 And bbb <> 9999 Then
-            bbb = 9999
-        ElseIf ddd = 429 And eee <> 9999 Then
-            eee = 9999
-        ElseIf ddd = 20 And ccc <> 9999 Then
-            ccc = 9999
+        If lastError = 429 And wmpMissing <> 9999 Then
+            wmpMissing = 9999
+        ElseIf lastError = 429 And gcMissing <> 9999 Then
+            gcMissing = 9999
+        ElseIf lastError = 20 And noPartnerCode <> 9999 Then
+            noPartnerCode = 9999
         End If
 
         Resume Next
