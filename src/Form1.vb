@@ -47,8 +47,8 @@ EndX:
         Dim FileNum As Integer = FreeFile()
         Dim WavPlayed As Integer = 0
         On Error GoTo EndA
-        ' Opening for input only checks that a.wav exists; if it fails, WavPlayed stays 0 and the tick
-        ' beeps instead.
+        ' Opening for input only checks that a.wav exists; if it fails, WavPlayed stays 0 and the
+        ' tick beeps instead.
         FileOpen(FileNum, "a.wav", OpenMode.Input)
         FileClose(FileNum)
         PlaySound("a.wav", 0, SND_ASYNC)
