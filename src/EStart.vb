@@ -14,20 +14,19 @@ Public Class EStart
     Public Shared Function GetOsFriendlyName() As String
         Dim result As String
         Dim rk As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion", False)
-        ' Before Windows 10 the version is only in CurrentVersion ("6.1"), and UBR may be missing.
+        ' Before Windows 10 the version is only in CurrentVersion ("6.1").
         Dim cv() As String = (rk.GetValue("CurrentVersion", "") & ".").Split("."c)
 
-        Dim mv As String = rk.GetValue("CurrentMajorVersionNumber", cv(0)).ToString()
-        Dim iv As String = rk.GetValue("CurrentMinorVersionNumber", cv(1)).ToString()
-        Dim nm As String = rk.GetValue("CurrentBuild", "").ToString()
-        Dim ur As String = rk.GetValue("UBR", "").ToString()
+        Dim major As String = rk.GetValue("CurrentMajorVersionNumber", cv(0)).ToString()
+        Dim minor As String = rk.GetValue("CurrentMinorVersionNumber", cv(1)).ToString()
+        Dim build As String = rk.GetValue("CurrentBuild", "").ToString()
         rk.Close()
 
-        Select Case Long.Parse(mv)
+        Select Case Long.Parse(major)
             Case 5
                 result = "Windows XP"
             Case 6
-                Select Case Long.Parse(iv)
+                Select Case Long.Parse(minor)
                     Case 0
                         result = "Windows Vista"
                     Case 1
@@ -40,10 +39,10 @@ Public Class EStart
                         result = "Windows"
                 End Select
             Case 10
-                If Long.Parse(iv) = 0 Then
+                If Long.Parse(minor) = 0 Then
                     ' Windows 11 still reports major version 10, so the build number tells them
                     ' apart: build 22631 gives "Windows 11", build 19045 gives "Windows 10".
-                    If Long.Parse(nm) >= 20000 Then
+                    If Long.Parse(build) >= 20000 Then
                         result = "Windows 11"
                     Else
                         result = "Windows 10"

@@ -30,7 +30,6 @@ Public Class EStartTests
                 key.SetValue("CurrentVersion", "6.3")
                 key.SetValue("CurrentMajorVersionNumber", major, RegistryValueKind.DWord)
                 key.SetValue("CurrentMinorVersionNumber", minor, RegistryValueKind.DWord)
-                key.SetValue("UBR", 1, RegistryValueKind.DWord)
             End If
         End Using
     End Sub
